@@ -16,6 +16,15 @@ Public Class Common
         If dtPending.Rows.Count = 0 Then
             Return False
         End If
-        Return Process.GetProcessesByName("Lanviria Companies House Filing Checker").Length = 0
+        Dim sChecker As String = "Lanviria Companies House Filing Checker"
+        For Each oProcess In Process.GetProcesses()
+            ' Under Mono a managed program's process is named after mono itself, so its command
+            ' line tells which program it runs.
+            Dim sCommandLine As String = "/proc/" & oProcess.Id & "/cmdline"
+            If oProcess.ProcessName = sChecker OrElse (IO.File.Exists(sCommandLine) AndAlso IO.File.ReadAllText(sCommandLine).Contains(sChecker & ".exe")) Then
+                Return False
+            End If
+        Next
+        Return True
     End Function
 End Class

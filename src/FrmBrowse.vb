@@ -703,6 +703,7 @@ Public Class FrmBrowse
                 ' The credentials are written to the details table after every request, and their
                 ' registry copies are blanked.
                 UpdateDetailstoDB()
+                If itype = 0 Then PopulateSubmissions()
 
             Catch ex As Exception
 
@@ -1177,7 +1178,7 @@ Public Class FrmBrowse
         Dim oData As OleDb.OleDbDataReader
         Dim strgsql As String
 
-        ' Only pending rows are listed. btnCheckOnline reads the id as the second ':'-separated
+        ' Only pending rows are listed, after the "All" entry that checks them all. btnCheckOnline reads the id as the second ':'-separated
         ' field, so this item format and that split must change together.
         strgsql = "Select [TransactionID],[FORM_NAME],[DATE] from history where SubType <> 'N/A' and " _
         & " SubType <> 'ACCEPT' and  SubType <> 'REJECT' and  SubType <> 'ERROR'"
@@ -1186,6 +1187,8 @@ Public Class FrmBrowse
         oCommand.CommandText = strgsql
         oData = oCommand.ExecuteReader()
         With cboSubmission
+            .Items.Clear()
+            .Items.Add("All")
             While oData.Read
                 .Items.Add(oData.Item("FORM_NAME") & ":" & oData.Item("TransactionID") & ": submitted on " & oData.Item("DATE"))
 

@@ -306,7 +306,7 @@ Public Class clsHMRC
     Public Function SubmitCH(ByVal strfilename As String) As String
         Try
             Dim HMRCXML As XmlDocument = New XmlDocument()
-            Dim serviceUri As New Uri("https://xmlgw.companieshouse.gov.uk/v1-0/xmlgw/Gateway")
+            Dim serviceUri As New Uri(GetSetting("CH FIler", "Paths", "Gateway", "https://xmlgw.companieshouse.gov.uk/v1-0/xmlgw/Gateway"))
             ' Keeps the indentation written by the generator, so the posted text matches the file
             ' layout.
             HMRCXML.PreserveWhitespace = True
