@@ -1,0 +1,93 @@
+Imports System.IO
+Imports Mono.Data.Sqlite
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' The program as its start lays it out: a data folder under APPDATA whose ORGFILES holds an
+''' empty database made from the schema, the settings the start writes, and the gateway stand-in
+''' on 127.0.0.1 accepting the presenter TESTER with the password SECRET1.
+''' </summary>
+Public Class Program
+    Implements IDisposable
+    Public Const Presenter As String = "TESTER"
+    Public Const Password As String = "SECRET1"
+    Public Shared ReadOnly Root As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", ".."))
+    Public Shared ReadOnly Accounts As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "accounts.html")
+    Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "chfiler-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly oGateway As Process
+    Private ReadOnly sStartFolder As String = Environment.CurrentDirectory
+
+    Public Sub New()
+        Directory.CreateDirectory(Path.Combine(Folder, "LANVIRIA DATA", "ORGFILES"))
+        Environment.CurrentDirectory = Folder
+        Environment.SetEnvironmentVariable("APPDATA", ".")
+        Using oConnection As New SqliteConnection("Data Source=" & Path.Combine(Folder, "LANVIRIA DATA", "ORGFILES", "CHHistory.mdb"))
+            oConnection.Open()
+            Using oCommand As New SqliteCommand(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "History.sql")), oConnection)
+                oCommand.ExecuteNonQuery()
+            End Using
+        End Using
+        Dim oListener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        oListener.Start()
+        Dim iPort As Integer = CType(oListener.LocalEndpoint, Net.IPEndPoint).Port
+        oListener.Stop()
+        oGateway = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(Root, "stubs", "Gateway", "bin", "Debug", "net48", "Gateway.exe") &
+                                 """ http://127.0.0.1:" & iPort & "/ " & Presenter & " " & Password) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        oGateway.StandardOutput.ReadLine()
+        SaveSetting("CH FIler", "Paths", "Gateway", "http://127.0.0.1:" & iPort & "/v1-0/xmlgw/Gateway")
+        SaveSetting("CH FIler", "Paths", "exepath", Path.Combine(Root, "stubs", "FilingChecker", "bin", "Debug", "net48"))
+        Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Run").Close()
+    End Sub
+
+    ''' <summary>
+    ''' A new data folder: DBPATH is left for the program to set, and the next load copies the
+    ''' database from ORGFILES.
+    ''' </summary>
+    Public Sub NewDataFolder()
+        SaveSetting("CH FIler", "Paths", "DBPATH", "")
+        If Directory.Exists(Path.Combine(Folder, "LANVIRIA DATA", "CHFiler")) Then
+            Directory.Delete(Path.Combine(Folder, "LANVIRIA DATA", "CHFiler"), True)
+        End If
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        oGateway.Kill()
+        Environment.CurrentDirectory = sStartFolder
+        Directory.Delete(Folder, True)
+    End Sub
+End Class
+
+<CollectionDefinition("Program")>
+Public Class ProgramCollection
+    Implements ICollectionFixture(Of Program)
+End Class
+
+''' <summary>
+''' Answers every modal window that opens while it lives, the message boxes included, and keeps
+''' their titles. The answer is Yes unless the test answers the window itself.
+''' </summary>
+Public Class Dialogs
+    Implements IDisposable
+    Public ReadOnly Titles As New List(Of String)
+    Private ReadOnly oAnswer As Action(Of Form)
+    Private ReadOnly oTimer As New Timer With {.Interval = 50}
+
+    Public Sub New(Optional ByVal oAnswer As Action(Of Form) = Nothing)
+        Me.oAnswer = oAnswer
+        AddHandler oTimer.Tick, AddressOf Answer
+        oTimer.Start()
+    End Sub
+
+    Private Sub Answer(ByVal sender As Object, ByVal e As EventArgs)
+        For Each oForm In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso f.Visible).ToList()
+            Titles.Add(oForm.Text)
+            If oAnswer IsNot Nothing Then oAnswer(oForm)
+            If oForm.Visible Then oForm.DialogResult = DialogResult.Yes
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        oTimer.Dispose()
+    End Sub
+End Class
