@@ -65,13 +65,15 @@ End Class
 
 ''' <summary>
 ''' Answers every modal window that opens while it lives, the message boxes included, and keeps
-''' their titles. The answer is Yes unless the test answers the window itself.
+''' their titles. The answer is Yes unless the test answers the window itself. Windows that were
+''' open before are left to whoever opened them.
 ''' </summary>
 Public Class Dialogs
     Implements IDisposable
     Public ReadOnly Titles As New List(Of String)
     Private ReadOnly oAnswer As Action(Of Form)
     Private ReadOnly oTimer As New Timer With {.Interval = 50}
+    Private ReadOnly oBefore As List(Of Form) = Application.OpenForms.Cast(Of Form)().ToList()
 
     Public Sub New(Optional ByVal oAnswer As Action(Of Form) = Nothing)
         Me.oAnswer = oAnswer
@@ -80,7 +82,7 @@ Public Class Dialogs
     End Sub
 
     Private Sub Answer(ByVal sender As Object, ByVal e As EventArgs)
-        For Each oForm In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso f.Visible).ToList()
+        For Each oForm In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso f.Visible AndAlso Not oBefore.Contains(f)).ToList()
             Titles.Add(oForm.Text)
             If oAnswer IsNot Nothing Then oAnswer(oForm)
             If oForm.Visible Then oForm.DialogResult = DialogResult.Yes
