@@ -6,7 +6,8 @@ Imports Mono.Data.Sqlite
 ''' <summary>
 ''' The program as its start lays it out: a data folder under APPDATA whose ORGFILES holds an
 ''' empty database made from the schema, the settings the start writes, and the gateway stand-in
-''' on 127.0.0.1 accepting the presenter TESTER with the password SECRET1.
+''' on 127.0.0.1 accepting the presenter TESTER with the password SECRET1. The user's settings
+''' are put back as they were when the tests end.
 ''' </summary>
 Public Class Program
     Implements IDisposable
@@ -17,9 +18,11 @@ Public Class Program
     Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "chfiler-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly oGateway As Process
     Private ReadOnly sStartFolder As String = Environment.CurrentDirectory
+    Private ReadOnly sSettings As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), ".mono", "registry", "CurrentUser", "software", "vb and vba program settings")
 
     Public Sub New()
         Directory.CreateDirectory(Path.Combine(Folder, "LANVIRIA DATA", "ORGFILES"))
+        Shell("cp -a """ & sSettings & """ """ & Folder & "/settings""")
         Environment.CurrentDirectory = Folder
         Environment.SetEnvironmentVariable("APPDATA", ".")
         Using oConnection As New SqliteConnection("Data Source=" & Path.Combine(Folder, "LANVIRIA DATA", "ORGFILES", "CHHistory.mdb"))
@@ -51,8 +54,13 @@ Public Class Program
         End If
     End Sub
 
+    Private Shared Sub Shell(ByVal sCommand As String)
+        Process.Start(New ProcessStartInfo("bash", "-c '" & sCommand & "'") With {.UseShellExecute = False}).WaitForExit()
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         oGateway.Kill()
+        Shell("rm -rf """ & sSettings & """; [ -d """ & Folder & "/settings"" ] && cp -a """ & Folder & "/settings"" """ & sSettings & """")
         Environment.CurrentDirectory = sStartFolder
         Directory.Delete(Folder, True)
     End Sub
