@@ -40,7 +40,6 @@ Namespace Global.OleDb
     End Class
 
     Public Class OleDbCommand
-        Implements IDisposable
         Public Property CommandText As String
         Public ReadOnly Property Parameters As New OleDbParameterCollection
         Private ReadOnly oConnection As OleDbConnection
@@ -78,8 +77,10 @@ Namespace Global.OleDb
             Return New OleDbDataReader(ToSqlite().ExecuteReader())
         End Function
 
-        Public Sub Dispose() Implements IDisposable.Dispose
-            Parameters.Values.Clear()
+        ''' <summary>
+        ''' Each execution makes and releases its own SQLite command, so nothing is held here.
+        ''' </summary>
+        Public Sub Dispose()
         End Sub
     End Class
 

@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 
 Module FilingChecker
     Sub Main()
-        Dim oForm As New Form With {.Text = "Filing Checker", .ClientSize = New Size(360, 80)}
+        Dim oForm As New Form With {.Text = "Filing Checker", .ClientSize = New Size(440, 80)}
         oForm.Controls.Add(New Label With {.Dock = DockStyle.Fill, .TextAlign = ContentAlignment.MiddleCenter,
             .Text = "Stand-in for the Filing Checker, which checks pending filings from the taskbar. It does nothing else."})
         Application.Run(oForm)
