@@ -18,7 +18,7 @@ Public Class Program
     Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "chfiler-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly oGateway As Process
     Private ReadOnly sStartFolder As String = Environment.CurrentDirectory
-    Private ReadOnly sSettings As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), ".mono", "registry", "CurrentUser", "software", "vb and vba program settings")
+    Private ReadOnly sSettings As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), ".mono", "registry", "CurrentUser", "software", "vb and vba program settings")
 
     Public Sub New()
         Directory.CreateDirectory(Path.Combine(Folder, "LANVIRIA DATA", "ORGFILES"))
