@@ -1178,8 +1178,9 @@ Public Class FrmBrowse
         Dim oData As OleDb.OleDbDataReader
         Dim strgsql As String
 
-        ' Only pending rows are listed, after the "All" entry that checks them all. btnCheckOnline reads the id as the second ':'-separated
-        ' field, so this item format and that split must change together.
+        ' Only pending rows are listed, after the "All" entry that checks them all. btnCheckOnline
+        ' reads the id as the second ':'-separated field, so this item format and that split must
+        ' change together.
         strgsql = "Select [TransactionID],[FORM_NAME],[DATE] from history where SubType <> 'N/A' and " _
         & " SubType <> 'ACCEPT' and  SubType <> 'REJECT' and  SubType <> 'ERROR'"
         strgsql = strgsql & " and CoSec = False"
