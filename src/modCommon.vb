@@ -40,7 +40,7 @@ Public Module modCommon
     Public Function GetNewSubmissionNo(ByVal bReportOnly As Boolean) As Long
         Dim lNumber As Long = Val(GetSetting("CH FIler", "Controls", "TransactionNo", "1"))
         If Not bReportOnly Then
-            SaveSetting("CH FIler", "Controls", "TransactionNo", lNumber + 1)
+            UpdateTransactionNo(lNumber + 1)
         End If
         Return lNumber
     End Function
