@@ -125,7 +125,7 @@ Public Class FrmBrowse
                 sError = sError & vbCrLf & "Error Text : " & dR.Item("Text") & vbCrLf
 
                 ' Error number 1046 adds a hint about the login credentials to the text.
-                If DS.Tables(sErrorTable).Rows(0)("Number".Trim) = "1046" Then
+                If dR("Number".Trim) = "1046" Then
                         sError = sError & "Check Companies House login credentials and company vat registration number. "
 
                     End If
@@ -595,8 +595,8 @@ Public Class FrmBrowse
             iretcode = 0
 
             ' The loop repeats while there is no reply, an acknowledgement, or an acknowledgement
-            ' with delete. It stops after 5 empty replies or when bExitFiling is set. Codes 2, 3
-            ' and 4 end it.
+            ' with delete, which sends the request again after the wait. It stops after 5 empty
+            ' replies or when bExitFiling is set. Codes 2, 3 and 4 end it.
             While (iretcode = 0 Or iretcode = 1 Or iretcode = 5) And icountretry < 5 And Not bExitFiling
 
                 iretcode = Checkresponse(sResponseFile)
@@ -613,7 +613,7 @@ Public Class FrmBrowse
                         'Delay the system
                         SubmitDetails = 0
 
-                    Case 1
+                    Case 1, 5
                         RtfSubmit.Text = RtfSubmit.Text & vbCrLf & "Busy....Retrying in 10 s"
                         Timer1.Interval = 10000
                         Timer1.Tag = 1
@@ -630,10 +630,11 @@ Public Class FrmBrowse
 
                         End If
 
+                        sResponseFile = SumbitHMRC(itype, lExistingID, bCompac)
                         SubmitDetails = 0
 
 
-                    Case 2, 3
+                    Case 2, 3, 4
 
                         'Read the error/response gateway
                         sResultText = ReadRespose(sResponseFile, itype, bsucess)
@@ -707,6 +708,7 @@ Public Class FrmBrowse
 
             Catch ex As Exception
 
+                ConOlEHistory.Close()
                 Throw ex
 
             End Try
@@ -775,7 +777,7 @@ Public Class FrmBrowse
             strPath = Replace(Replace(UCase(strPath), "\CM+", ""), "\\", "\")
 
             If Strings.Left(strPath, 1) = "\" Then
-                strPath = strPath & "\"
+                strPath = "\" & strPath
 
             End If
             ' The box is still hidden at this point, so its CheckedChanged handler returns without
@@ -885,6 +887,8 @@ Public Class FrmBrowse
         Try
             oCommand.ExecuteNonQuery()
         Catch ex As Exception
+            oCommand.Dispose()
+            ConOlEHistory.Close()
             Throw ex
 
         End Try
@@ -1096,10 +1100,10 @@ Public Class FrmBrowse
         Dim sSQL As String
         Dim sEncryptPassword As String
 
-        clsEncryptor.EncryptRijndael(Replace(txtPassword.Text, "'", ""), sEncryptPassword)
-        ' The values are concatenated into the SQL, so single quotes are stripped first, including
-        ' from the password before encryption. With no WHERE clause every row of details is
-        ' updated. The plain password column is cleared.
+        clsEncryptor.EncryptRijndael(txtPassword.Text, sEncryptPassword)
+        ' The values are concatenated into the SQL, so single quotes are stripped first from the
+        ' user and email; the encrypted password holds none. With no WHERE clause every row of
+        ' details is updated. The plain password column is cleared.
         sSQL = "Update details set [IF_PASSWORD] = null,[IF_PASSWORD_ENC] = '" & sEncryptPassword & "',[IF_USERID] = '" & _
         Replace(TxtUname.Text, "'", "") & "',[TEMPSTR1] = '" & Replace(txtemail.Text, "'", "") & "'"
 
@@ -1700,6 +1704,7 @@ Public Class FrmBrowse
 
             End If
 
+            bCompac = False
             iIndexPos1 = InStr(sContent, "Compac Accounts Production")
 
             If iIndexPos1 > 0 Then

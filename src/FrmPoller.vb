@@ -59,6 +59,7 @@ Public Class FrmPoller
 
         ourKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
         ourKey.SetValue(name, path)
+        ourKey.Close()
 
     End Sub
 
@@ -67,6 +68,7 @@ Public Class FrmPoller
         ourKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
         ' False means a missing value is ignored instead of raising an error.
         ourKey.DeleteValue(name, False)
+        ourKey.Close()
     End Sub
 
     Private Sub chknoshow_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chknoshow.CheckedChanged

@@ -171,12 +171,10 @@ Public Class clsHMRC
             writer.WriteStartElement("Filename")
             ' Replace is case-sensitive here, so a ".HTML" extension is not stripped.
             Dim strFN As String = Replace(FrmBrowse.TxtHtmlPath.Text, ".html", "")
-            ' Builds the file name from the last path segment, with both Mid's length and Left
-            ' capped. Mid takes at most as many characters as the last backslash's position, and
-            ' Left keeps at most 27. ".html" is appended and every "&" is removed. Example:
-            ' C:\Accounts\Folder\Report&Notes.html has its last backslash at position 19, giving
-            ' Report&Notes, then ReportNotes.html.
-            writer.WriteValue(Replace(Left(Mid(strFN, InStrRev(strFN, "\") + 1, InStrRev(strFN, "\")), 27) + ".html", "&", ""))
+            ' Builds the file name from the last path segment, of which Left keeps at most 27
+            ' characters. ".html" is appended and every "&" is removed. Example:
+            ' C:\Accounts\Folder\Report&Notes.html gives Report&Notes, then ReportNotes.html.
+            writer.WriteValue(Replace(Left(Mid(strFN, InStrRev(strFN, "\") + 1), 27) + ".html", "&", ""))
             writer.WriteEndElement()
 
             writer.WriteStartElement("ContentType")
@@ -249,6 +247,9 @@ Public Class clsHMRC
                 Console.WriteLine("We are at end of file")
             Else
                 Console.WriteLine(e)
+                writer.Close()
+                br.Close()
+                Throw
             End If
         End Try
 
@@ -256,6 +257,7 @@ Public Class clsHMRC
         writer.WriteEndDocument()
         writer.Flush()
         writer.Close()
+        br.Close()
 
     End Sub
     ''' <summary>
@@ -292,6 +294,7 @@ Public Class clsHMRC
             For i As Integer = 0 To CInt(numBytes) - 1
                 data(i) = br.ReadByte()
             Next
+            br.Close()
             bytes = data
         Catch ex As Exception
             Throw ex
@@ -336,7 +339,10 @@ Public Class clsHMRC
 
             ' The reply replaces the request in HMRCXML. A reply that is not XML throws into the
             ' handler below.
-            HMRCXML.LoadXml(sr.ReadToEnd())
+            Dim sReply As String = sr.ReadToEnd()
+            sr.Close()
+            Response.Close()
+            HMRCXML.LoadXml(sReply)
             strfilename.Replace("Submit", "Response")
 
             ' Regex.Replace changes every "Submit" in the full path, folder names included.

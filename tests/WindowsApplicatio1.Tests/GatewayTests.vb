@@ -100,6 +100,69 @@ Public Class GatewayTests
         Assert.Equal("REJECT", Query("Select SubType from History where TransactionID = " & sRejected).Rows(0)(0))
     End Sub
 
+    ''' <summary>
+    ''' Points the program at a gateway on 127.0.0.1 that answers each request with the next of
+    ''' the replies, and fills lClasses with the class of each request. Dispose the listener and
+    ''' put the Gateway setting back afterwards.
+    ''' </summary>
+    Private Function ScriptedGateway(ByVal lClasses As List(Of String), ByVal ParamArray sReplies() As String) As Net.HttpListener
+        Dim oPort As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        oPort.Start()
+        Dim sPrefix As String = "http://127.0.0.1:" & CType(oPort.LocalEndpoint, Net.IPEndPoint).Port & "/"
+        oPort.Stop()
+        Dim oListener As New Net.HttpListener
+        oListener.Prefixes.Add(sPrefix)
+        oListener.Start()
+        Dim oServer As New Threading.Thread(Sub()
+                                                Try
+                                                    For Each sReply In sReplies
+                                                        Dim oContext As Net.HttpListenerContext = oListener.GetContext()
+                                                        Dim oRequest As New Xml.XmlDocument
+                                                        oRequest.Load(oContext.Request.InputStream)
+                                                        lClasses.Add(oRequest.GetElementsByTagName("Class")(0).InnerText)
+                                                        Dim bReply As Byte() = Text.Encoding.UTF8.GetBytes(sReply)
+                                                        oContext.Response.OutputStream.Write(bReply, 0, bReply.Length)
+                                                        oContext.Response.Close()
+                                                    Next
+                                                Catch ex As Exception
+                                                End Try
+                                            End Sub) With {.IsBackground = True}
+        oServer.Start()
+        SaveSetting("CH FIler", "Paths", "Gateway", sPrefix & "v1-0/xmlgw/Gateway")
+        Return oListener
+    End Function
+
+    <Fact>
+    Public Sub AStatusCheckAnsweredWithAnAcknowledgementAsksAgainAndReadsAResponseWithDelete()
+        Dim oForm As FrmBrowse = OpenBrowse()
+        FillSubmission(oForm)
+        Dim sNumber As String = Submit(oForm).PadLeft(6, "0")
+        Dim sGateway As String = GetSetting("CH FIler", "Paths", "Gateway")
+        Dim lClasses As New List(Of String)
+        ' The watchdog ends a check that would never stop, so that the test fails and does not hang.
+        Using oWatchdog As New Threading.Timer(Sub()
+                                                   GetType(FrmBrowse).GetField("bExitFiling", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(oForm, True)
+                                                   oForm.BeginInvoke(Sub() oForm.Timer1.Enabled = False)
+                                               End Sub, Nothing, 120000, Threading.Timeout.Infinite),
+              oListener As Net.HttpListener = ScriptedGateway(lClasses,
+                "<GovTalkMessage><Header><MessageDetails><Class>GetSubmissionStatus</Class><Qualifier>acknowledgement</Qualifier><Function>delete</Function></MessageDetails></Header></GovTalkMessage>",
+                "<GovTalkMessage><Header><MessageDetails><Class>GetSubmissionStatus</Class><Qualifier>response</Qualifier><Function>delete</Function><TransactionID>" & sNumber & "</TransactionID></MessageDetails></Header>" &
+                "<Body><SubmissionStatus><Status><SubmissionNumber>" & sNumber & "</SubmissionNumber><StatusCode>ACCEPT</StatusCode><CompanyNumber>01234567</CompanyNumber></Status></SubmissionStatus></Body></GovTalkMessage>",
+                "<GovTalkMessage><Header><MessageDetails><Class>StatusAck</Class><Qualifier>response</Qualifier><GatewayTimestamp>T1</GatewayTimestamp><TransactionID>" & sNumber & "</TransactionID></MessageDetails></Header></GovTalkMessage>")
+            Try
+                oForm.cboSubmission.SelectedItem = oForm.cboSubmission.Items.Cast(Of String).First(Function(s) s.Contains(":" & Val(sNumber) & ":"))
+                Using oDialogs As New Dialogs
+                    Raise(oForm.btnCheckOnline, "Click")
+                End Using
+            Finally
+                SaveSetting("CH FIler", "Paths", "Gateway", sGateway)
+            End Try
+        End Using
+        Assert.Equal({"GetSubmissionStatus", "GetSubmissionStatus", "StatusAck"}, lClasses)
+        Assert.Equal("ACCEPT", Query("Select SubType from History where TransactionID = " & Val(sNumber)).Rows(0)(0))
+        Assert.Contains("The Acknowledgment has been sent", oForm.RtfSubmit.Text)
+    End Sub
+
     Private Sub DoubleClickRow(ByVal oForm As FrmBrowse, ByVal sNumber As String, ByVal oDialogs As Dialogs)
         oForm.TbControl.SelectedTab = oForm.History
         Raise(oForm.TbControl, "Click")

@@ -71,9 +71,11 @@ Public Class RuleTests
 
     Private Function Envelope(ByVal sUser As String, ByVal sPassword As String, ByVal bKeyID As Boolean) As XmlDocument
         Dim oForm As FrmBrowse = OpenBrowse()
-        Directory.CreateDirectory(Path.Combine(Program.Folder, "Accounts", "Folder"))
-        File.Copy(Program.Accounts, Path.Combine(Program.Folder, "Accounts", "Folder", "Report&Notes.html"), True)
-        oForm.TxtHtmlPath.Text = Program.Folder & "\Accounts\Folder\Report&Notes.html"
+        ' A short path, such as /tmp\Report&Notes.html: its last backslash comes well before the end
+        ' of the file name.
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), "Report&Notes.html")
+        File.Copy(Program.Accounts, sFile, True)
+        oForm.TxtHtmlPath.Text = Path.GetDirectoryName(sFile) & "\Report&Notes.html"
         Dim dicCompany As New Dictionary(Of String, String) From {
             {"transactionID", "000042"}, {"Gatewaytest", "0"}, {"CHUserName", sUser}, {"CHPassword", sPassword}, {"Email", "tester@example.com"},
             {"CompNo", "01234567"}, {"Type", "EW"}, {"CompanyName", "Example Trading Limited"}, {"CompAuth", "ABC123"}, {"KeyID", bKeyID.ToString}, {"Datesigned", "2026-03-31"}}
@@ -81,6 +83,7 @@ Public Class RuleTests
         Using oDialogs As New Dialogs
             oEnvelope.Load(New clsHMRC().GenerateSubmitXML(dicCompany, Nothing, "Example"))
         End Using
+        File.Delete(sFile)
         Return oEnvelope
     End Function
 
