@@ -106,10 +106,7 @@ Public Class GatewayTests
     ''' put the Gateway setting back afterwards.
     ''' </summary>
     Private Function ScriptedGateway(ByVal lClasses As List(Of String), ByVal ParamArray sReplies() As String) As Net.HttpListener
-        Dim oPort As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        oPort.Start()
-        Dim sPrefix As String = "http://127.0.0.1:" & CType(oPort.LocalEndpoint, Net.IPEndPoint).Port & "/"
-        oPort.Stop()
+        Dim sPrefix As String = "http://127.0.0.1:" & Program.FreePort() & "/"
         Dim oListener As New Net.HttpListener
         oListener.Prefixes.Add(sPrefix)
         oListener.Start()

@@ -31,10 +31,7 @@ Public Class Program
                 oCommand.ExecuteNonQuery()
             End Using
         End Using
-        Dim oListener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        oListener.Start()
-        Dim iPort As Integer = CType(oListener.LocalEndpoint, Net.IPEndPoint).Port
-        oListener.Stop()
+        Dim iPort As Integer = FreePort()
         oGateway = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(Root, "stubs", "Gateway", "bin", "Debug", "net48", "Gateway.exe") &
                                  """ http://127.0.0.1:" & iPort & "/ " & Presenter & " " & Password) With {.UseShellExecute = False, .RedirectStandardOutput = True})
         oGateway.StandardOutput.ReadLine()
@@ -53,6 +50,16 @@ Public Class Program
             Directory.Delete(Path.Combine(Folder, "LANVIRIA DATA", "CHFiler"), True)
         End If
     End Sub
+
+    ''' <summary>
+    ''' A port on 127.0.0.1 that nothing listens on.
+    ''' </summary>
+    Public Shared Function FreePort() As Integer
+        Dim oListener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        oListener.Start()
+        FreePort = CType(oListener.LocalEndpoint, Net.IPEndPoint).Port
+        oListener.Stop()
+    End Function
 
     Private Shared Sub Shell(ByVal sCommand As String)
         Process.Start(New ProcessStartInfo("bash", "-c '" & sCommand & "'") With {.UseShellExecute = False}).WaitForExit()
