@@ -3,8 +3,8 @@
 ''' Checker.
 ''' </summary>
 Public Class Common
-    Public Shared _logedInAgentName As String = ""
-    Public Shared _txtPreivewpath As String = ""
+    Public Shared _loggedInAgentName As String = ""
+    Public Shared _txtPreviewPath As String = ""
 
     ''' <summary>
     ''' True when the history holds pending submissions and the Filing Checker that FrmPoller

@@ -83,7 +83,7 @@ Partial Class FrmBrowse
         Me.FileToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ExitToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ConfigureToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ChangeTranactionIDToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ChangeTransactionIDToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.HelpToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.AboutToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
@@ -711,16 +711,16 @@ Partial Class FrmBrowse
         '
         'ConfigureToolStripMenuItem
         '
-        Me.ConfigureToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ChangeTranactionIDToolStripMenuItem})
+        Me.ConfigureToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ChangeTransactionIDToolStripMenuItem})
         Me.ConfigureToolStripMenuItem.Name = "ConfigureToolStripMenuItem"
         Me.ConfigureToolStripMenuItem.Size = New System.Drawing.Size(72, 20)
         Me.ConfigureToolStripMenuItem.Text = "Configure"
         '
-        'ChangeTranactionIDToolStripMenuItem
+        'ChangeTransactionIDToolStripMenuItem
         '
-        Me.ChangeTranactionIDToolStripMenuItem.Name = "ChangeTranactionIDToolStripMenuItem"
-        Me.ChangeTranactionIDToolStripMenuItem.Size = New System.Drawing.Size(194, 22)
-        Me.ChangeTranactionIDToolStripMenuItem.Text = "Change Transaction ID"
+        Me.ChangeTransactionIDToolStripMenuItem.Name = "ChangeTransactionIDToolStripMenuItem"
+        Me.ChangeTransactionIDToolStripMenuItem.Size = New System.Drawing.Size(194, 22)
+        Me.ChangeTransactionIDToolStripMenuItem.Text = "Change Transaction ID"
         '
         'HelpToolStripMenuItem
         '
@@ -861,7 +861,7 @@ End Sub
     Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ConfigureToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ChangeTranactionIDToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ChangeTransactionIDToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ChkHidenon As System.Windows.Forms.CheckBox
     Friend WithEvents Label10 As System.Windows.Forms.Label

@@ -81,7 +81,7 @@ Public Class FrmBrowse
     ''' is set only for a submission reply that has no Error tables. The response file is deleted
     ''' before returning, so it cannot be read a second time.
     ''' </summary>
-    Function ReadRespose(ByVal sFilename As String, ByVal itype As Int16, ByRef bSuccess As Boolean) As String
+    Function ReadResponse(ByVal sFilename As String, ByVal itype As Int16, ByRef bSuccess As Boolean) As String
 
         Dim DS As New DataSet
         Dim dR As DataRow
@@ -247,14 +247,14 @@ Public Class FrmBrowse
         Catch
 
         End Try
-        ReadRespose = sError
+        ReadResponse = sError
 
     End Function
     ''' <summary>
     ''' iType 0 builds the submission, 1 a status request, and 2 an acknowledgement. The XML is sent
     ''' and the path of the response file is returned. The request file is deleted after sending.
     ''' </summary>
-    Function SumbitHMRC(ByVal iType As Int16, Optional ByVal sExistingID As String = "", Optional ByVal bcompac As Boolean = False) As String
+    Function SubmitHMRC(ByVal iType As Int16, Optional ByVal sExistingID As String = "", Optional ByVal bcompac As Boolean = False) As String
 
         Me.Cursor = Cursors.WaitCursor
         Dim DtUserDetails As New DataTable
@@ -270,7 +270,7 @@ Public Class FrmBrowse
             .Add("CHUserName", TxtUname.Text)
             ' The password is always sent in upper case.
             .Add("CHPassword", UCase(txtPassword.Text))
-            .Add("Sender", Common._logedInAgentName)
+            .Add("Sender", Common._loggedInAgentName)
             .Add("CompanyName", TxtCompanyName.Text)
             .Add("CompNo", txtCompanyNumber.Text)
             .Add("CompAuth", TxtCompAuth.Text)
@@ -371,7 +371,7 @@ Public Class FrmBrowse
         sResponseFile = Transaction.SubmitCH(sXmlPath)
         Application.DoEvents()
 
-        SumbitHMRC = sResponseFile
+        SubmitHMRC = sResponseFile
 
         Try
             If System.IO.File.Exists(sXmlPath) Then
@@ -433,7 +433,7 @@ Public Class FrmBrowse
         Dim sResponseFile As String
         Dim sStatus As String
         Dim sResultText As String
-        Dim bsucess As Boolean
+        Dim bSuccess As Boolean
         Dim iretcode As String
         Dim icountretry As Int16
         Dim sEncryptPassword As String
@@ -458,10 +458,10 @@ Public Class FrmBrowse
             Dim ivalidationCode As String
             ' This must run before the company number checks below. It may fill a blank company
             ' number or name from the file and sets bllp, which the length rule depends on.
-            ivalidationCode = checkFileisXMl(TxtHtmlPath.Text)
+            ivalidationCode = checkFileIsXml(TxtHtmlPath.Text)
             Application.DoEvents()
 
-            ' Codes -2 and -3 have already shown their own message inside checkFileisXMl.
+            ' Codes -2 and -3 have already shown their own message inside checkFileIsXml.
             If Not ivalidationCode = 0 Then
                 If ivalidationCode = -1 Then
                     MsgBox("The File attached is not a valid xhtml file", MsgBoxStyle.Exclamation, "Invalid File")
@@ -590,7 +590,7 @@ Public Class FrmBrowse
                 iTransactionId = lExistingID.PadLeft(6, "0")
             End If
 
-            sResponseFile = SumbitHMRC(itype, lExistingID, bCompac)
+            sResponseFile = SubmitHMRC(itype, lExistingID, bCompac)
             Application.DoEvents()
             iretcode = 0
 
@@ -630,14 +630,14 @@ Public Class FrmBrowse
 
                         End If
 
-                        sResponseFile = SumbitHMRC(itype, lExistingID, bCompac)
+                        sResponseFile = SubmitHMRC(itype, lExistingID, bCompac)
                         SubmitDetails = 0
 
 
                     Case 2, 3, 4
 
                         'Read the error/response gateway
-                        sResultText = ReadRespose(sResponseFile, itype, bsucess)
+                        sResultText = ReadResponse(sResponseFile, itype, bSuccess)
                         SubmitDetails = iTransactionId
 
                 End Select
@@ -650,7 +650,7 @@ Public Class FrmBrowse
                 Select Case itype
                     Case 0
                         clsEncryptor.EncryptRijndael(txtPassword.Text, sEncryptPassword)
-                        If bsucess Then
+                        If bSuccess Then
 
                             ' TransactionID is placed in the SQL text. Every other value is
                             ' positional, so the AddWithValue calls must follow the column order.
@@ -1382,7 +1382,7 @@ Public Class FrmBrowse
                 If Not .FileName = "" Then
                     If Not .FileName = "*.html" Then
                         TxtHtmlPath.Text = .FileName
-                        checkFileisXMl(TxtHtmlPath.Text)
+                        checkFileIsXml(TxtHtmlPath.Text)
                     End If
                 End If
             End If
@@ -1556,7 +1556,7 @@ Public Class FrmBrowse
 
         If Not TxtHtmlPath.Text = "" Then
             If System.IO.File.Exists(TxtHtmlPath.Text) Then
-                Common._txtPreivewpath = TxtHtmlPath.Text
+                Common._txtPreviewPath = TxtHtmlPath.Text
                 Dim dFrmBrowser As New FrmBrowser
                 dFrmBrowser.ShowDialog()
                 dFrmBrowser.Dispose()
@@ -1575,7 +1575,7 @@ Public Class FrmBrowse
 
     End Sub
 
-    Private Sub ChangeTranactionIDToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChangeTranactionIDToolStripMenuItem.Click
+    Private Sub ChangeTransactionIDToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChangeTransactionIDToolStripMenuItem.Click
         Dim dfrmModID As New ModifyTNumber
         dfrmModID.ShowDialog()
 
@@ -1595,7 +1595,7 @@ Public Class FrmBrowse
     ''' number mismatch, and -3 when the user declines to continue after a missing tag. It also sets
     ''' sPeriodEndDate, bCompac and bllp.
     ''' </summary>
-    Function checkFileisXMl(ByVal SfileName As String) As Integer
+    Function checkFileIsXml(ByVal SfileName As String) As Integer
 
         Dim xDoc As New XmlDocument
         Dim sContent As String
@@ -1625,7 +1625,7 @@ Public Class FrmBrowse
                 If Not txtCompanyNumber.Text = sCompNo Then
                     If Not txtCompanyNumber.Text = "" Then
                         MsgBox("The Company Registration number(" & txtCompanyNumber.Text & ") is not the same as the registration number in the xhtml file(" & sCompNo & ")", MsgBoxStyle.Exclamation, "Incorrect Information")
-                        checkFileisXMl = -2
+                        checkFileIsXml = -2
                         Exit Function
 
                     Else
@@ -1639,9 +1639,9 @@ Public Class FrmBrowse
                                    MsgBoxStyle.YesNo, "Missing Tag?")
 
                 If sResponse = vbYes Then
-                    checkFileisXMl = 0
+                    checkFileIsXml = 0
                 Else
-                    checkFileisXMl = -3
+                    checkFileIsXml = -3
 
                 End If
                 Exit Function
@@ -1660,7 +1660,7 @@ Public Class FrmBrowse
                 If Not LCase(Replace(TxtCompanyName.Text, "&", "&amp;")) = LCase(sCompanyName) Then
                     If Not TxtCompanyName.Text = "" Then
                         MsgBox("The Company Name(" & TxtCompanyName.Text & ") is not the same as the name in the xhtml file(" & sCompanyName & ")", MsgBoxStyle.Exclamation, "Incorrect Information")
-                        checkFileisXMl = -2
+                        checkFileIsXml = -2
 
                         Exit Function
 
@@ -1675,9 +1675,9 @@ Public Class FrmBrowse
                                    MsgBoxStyle.YesNo, "Missing Tag?")
 
                 If sResponse = vbYes Then
-                    checkFileisXMl = 0
+                    checkFileIsXml = 0
                 Else
-                    checkFileisXMl = -3
+                    checkFileIsXml = -3
 
                 End If
                 Exit Function
@@ -1725,9 +1725,9 @@ Public Class FrmBrowse
 
             End If
 
-            checkFileisXMl = 0
+            checkFileIsXml = 0
         Catch ex As Exception
-            checkFileisXMl = -1
+            checkFileIsXml = -1
         End Try
 
     End Function

@@ -35,7 +35,7 @@ Partial Class FrmSubmit
         Me.TxtUname = New System.Windows.Forms.TextBox()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.TextBox1 = New System.Windows.Forms.TextBox()
-        Me.btnSumbit = New System.Windows.Forms.Button()
+        Me.btnSubmit = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
         'TxtCompAuth
@@ -137,21 +137,21 @@ Partial Class FrmSubmit
         Me.TextBox1.Size = New System.Drawing.Size(88, 20)
         Me.TextBox1.TabIndex = 40
         '
-        'btnSumbit
+        'btnSubmit
         '
-        Me.btnSumbit.Location = New System.Drawing.Point(299, 330)
-        Me.btnSumbit.Name = "btnSumbit"
-        Me.btnSumbit.Size = New System.Drawing.Size(105, 32)
-        Me.btnSumbit.TabIndex = 41
-        Me.btnSumbit.Text = "Submit"
-        Me.btnSumbit.UseVisualStyleBackColor = True
+        Me.btnSubmit.Location = New System.Drawing.Point(299, 330)
+        Me.btnSubmit.Name = "btnSubmit"
+        Me.btnSubmit.Size = New System.Drawing.Size(105, 32)
+        Me.btnSubmit.TabIndex = 41
+        Me.btnSubmit.Text = "Submit"
+        Me.btnSubmit.UseVisualStyleBackColor = True
         '
         'FrmSubmit
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(429, 383)
-        Me.Controls.Add(Me.btnSumbit)
+        Me.Controls.Add(Me.btnSubmit)
         Me.Controls.Add(Me.TextBox1)
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.txtemail)
@@ -183,5 +183,5 @@ Partial Class FrmSubmit
     Friend WithEvents TxtUname As System.Windows.Forms.TextBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
-    Friend WithEvents btnSumbit As System.Windows.Forms.Button
+    Friend WithEvents btnSubmit As System.Windows.Forms.Button
 End Class

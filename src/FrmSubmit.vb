@@ -1,9 +1,9 @@
 ''' <summary>
-''' Wired by Handles to btnSumbit, declared WithEvents in the designer partial.
+''' Wired by Handles to btnSubmit, declared WithEvents in the designer partial.
 ''' </summary>
 Public Class FrmSubmit
 
-    Private Sub btnSumbit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSumbit.Click
+    Private Sub btnSubmit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSubmit.Click
 
     End Sub
 End Class

@@ -53,7 +53,7 @@ Public Class BrowseTests
     Public Sub TheIxbrlFileFillsABlankNameAndNumberAndTheNumberTakesDigitsOnly()
         Dim oForm As FrmBrowse = OpenBrowse()
         oForm.TbControl.SelectedTab = oForm.lblCompinfo
-        Assert.Equal(0, oForm.checkFileisXMl(Program.Accounts))
+        Assert.Equal(0, oForm.checkFileIsXml(Program.Accounts))
         Assert.Equal("Example Trading Limited", oForm.TxtCompanyName.Text)
         Assert.Equal("01234567", oForm.txtCompanyNumber.Text)
         Dim oLetter As New KeyPressEventArgs("A"c)
@@ -70,7 +70,7 @@ Public Class BrowseTests
         Dim oForm As FrmBrowse = OpenBrowse()
         oForm.TxtCompanyName.Text = "Other Company Limited"
         Using oDialogs As New Dialogs
-            Assert.Equal(-2, oForm.checkFileisXMl(Program.Accounts))
+            Assert.Equal(-2, oForm.checkFileIsXml(Program.Accounts))
             Assert.Contains("Incorrect Information", oDialogs.Titles)
         End Using
     End Sub
@@ -132,7 +132,7 @@ Public Class BrowseTests
                                               Raise(CType(oDialog, ModifyTNumber).OK_Button, "Click")
                                           End If
                                       End Sub)
-            oForm.ChangeTranactionIDToolStripMenuItem.PerformClick()
+            oForm.ChangeTransactionIDToolStripMenuItem.PerformClick()
         End Using
         Assert.Equal(lNext, GetNewSubmissionNo(False))
         Assert.Equal(lNext + 1, GetNewSubmissionNo(True))

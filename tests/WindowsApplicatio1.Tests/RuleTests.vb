@@ -30,11 +30,11 @@ Public Class RuleTests
     End Sub
 
     <Fact>
-    Public Sub ReadResposeReportsAnErrorWithTheCredentialsHint()
+    Public Sub ReadResponseReportsAnErrorWithTheCredentialsHint()
         Dim bSuccess As Boolean
         Dim sFile As String = Reply("<GovTalkMessage><Header><MessageDetails><Class>Accounts</Class><Qualifier>error</Qualifier></MessageDetails></Header>" &
                                     "<GovTalkDetails><GovTalkErrors><Error><RaisedBy>Gateway</RaisedBy><Number>1046</Number><Type>fatal</Type><Text>Authentication Failure</Text></Error></GovTalkErrors></GovTalkDetails></GovTalkMessage>")
-        Dim sText As String = OpenBrowse().ReadRespose(sFile, 0, bSuccess)
+        Dim sText As String = OpenBrowse().ReadResponse(sFile, 0, bSuccess)
         Assert.Equal("RaisedBy : Gateway" & vbCrLf & "Error Number : 1046" & vbCrLf & "Error Type : fatal" & vbCrLf & "Error Text : Authentication Failure" & vbCrLf &
                      "Check Companies House login credentials and company vat registration number. ", sText)
         Assert.False(bSuccess)
@@ -42,10 +42,10 @@ Public Class RuleTests
     End Sub
 
     <Fact>
-    Public Sub ReadResposeStatusUpdatesTheRowMatchedWithoutPrefixOrWhenPadded()
+    Public Sub ReadResponseStatusUpdatesTheRowMatchedWithoutPrefixOrWhenPadded()
         Dim oForm As FrmBrowse = OpenBrowse()
         Query("Insert into History (TransactionID, FORM_NAME, SubType, RegistrationNo, LOG) values (7, 'Scot Ltd', 'PENDING', '00012345', 'old log'), (8, 'Other Ltd', 'PENDING', '00012345', 'other log')")
-        oForm.ReadRespose(Reply("<GovTalkMessage><Header><MessageDetails><Class>GetSubmissionStatus</Class><Qualifier>response</Qualifier><TransactionID>000009</TransactionID></MessageDetails></Header>" &
+        oForm.ReadResponse(Reply("<GovTalkMessage><Header><MessageDetails><Class>GetSubmissionStatus</Class><Qualifier>response</Qualifier><TransactionID>000009</TransactionID></MessageDetails></Header>" &
                                 "<Body><SubmissionStatus><Status><SubmissionNumber>000007</SubmissionNumber><StatusCode>REJECT</StatusCode><CompanyNumber>SC012345</CompanyNumber>" &
                                 "<Rejections><Reject><RejectCode>0050</RejectCode><Description>Bad date</Description><InstanceNumber>1</InstanceNumber></Reject></Rejections>" &
                                 "<Examiner><Telephone>0303</Telephone><Comment>Fix the date</Comment></Examiner></Status></SubmissionStatus></Body></GovTalkMessage>"), 1, False)
@@ -58,14 +58,14 @@ Public Class RuleTests
     End Sub
 
     <Fact>
-    Public Sub ReadResposeConfirmsAnAcknowledgementAndASubmission()
+    Public Sub ReadResponseConfirmsAnAcknowledgementAndASubmission()
         Dim oForm As FrmBrowse = OpenBrowse()
         Dim bSuccess As Boolean
         Assert.Equal(vbCrLf & "Gateway Timestamp :T1" & vbCrLf & "The Acknowledgment has been sent",
-                     oForm.ReadRespose(Reply("<GovTalkMessage><Header><MessageDetails><Class>StatusAck</Class><Qualifier>response</Qualifier><TransactionID>000005</TransactionID><GatewayTimestamp>T1</GatewayTimestamp></MessageDetails></Header></GovTalkMessage>"), 2, bSuccess))
+                     oForm.ReadResponse(Reply("<GovTalkMessage><Header><MessageDetails><Class>StatusAck</Class><Qualifier>response</Qualifier><TransactionID>000005</TransactionID><GatewayTimestamp>T1</GatewayTimestamp></MessageDetails></Header></GovTalkMessage>"), 2, bSuccess))
         Assert.False(bSuccess)
         Assert.Contains("Transaction ID :000004",
-                        oForm.ReadRespose(Reply("<GovTalkMessage><Header><MessageDetails><Class>Accounts</Class><Qualifier>response</Qualifier><TransactionID>000004</TransactionID><GatewayTimestamp>T2</GatewayTimestamp></MessageDetails></Header></GovTalkMessage>"), 0, bSuccess))
+                        oForm.ReadResponse(Reply("<GovTalkMessage><Header><MessageDetails><Class>Accounts</Class><Qualifier>response</Qualifier><TransactionID>000004</TransactionID><GatewayTimestamp>T2</GatewayTimestamp></MessageDetails></Header></GovTalkMessage>"), 0, bSuccess))
         Assert.True(bSuccess)
     End Sub
 
