@@ -1337,7 +1337,7 @@ Public Class FrmBrowse
         End If
     End Sub
 
-    Private Sub btnCheckOnline_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) _
+    Private Sub btnCheckOnline_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
         Handles btnCheckOnline.Click
 
         'Generate request on what we are requesting
@@ -1390,7 +1390,7 @@ Public Class FrmBrowse
         End With
     End Sub
 
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Button1.Enabled = False
 
         If Not TxtHtmlPath.Text = "" Then
@@ -1427,7 +1427,7 @@ Public Class FrmBrowse
         End Try
     End Sub
 
-    Private Sub Button2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnViewDetails.Click
+    Private Sub BtnViewDetails_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnViewDetails.Click
         Dim dfrmWebPage As New FrmSubmit
         dfrmWebPage.ShowDialog()
     End Sub

@@ -49,7 +49,7 @@ Public Class FrmPoller
         End Try
 
     End Sub
-    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles BtnClose.Click
+    Private Sub BtnClose_Click(sender As System.Object, e As System.EventArgs) Handles BtnClose.Click
         Me.Close()
     End Sub
 
@@ -76,7 +76,7 @@ Public Class FrmPoller
         SaveSetting("CH FIler", "Controls", "Showmsg", chknoshow.Checked = False)
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkonstartup.CheckedChanged
+    Private Sub chkonstartup_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkonstartup.CheckedChanged
 
         Dim p As String
 
