@@ -91,7 +91,7 @@ Public Class FrmBrowse
         Dim sCompanyNumber As String
         Dim scode As String
         Dim sComment As String
-        Dim iType1 As Integer
+        Dim iLastRow As Integer
         Dim oCommand As New OleDb.OleDbCommand("", ConOlEHistory)
         Dim iError As Integer
         Dim sErrorTable As String
@@ -146,14 +146,14 @@ Public Class FrmBrowse
                 Select Case DS.Tables(i).TableName
                     Case "Status"
                         ' Only the last row of the Status table is used.
-                        iType1 = DS.Tables(DS.Tables(i).TableName).Rows.Count - 1
+                        iLastRow = DS.Tables(i).Rows.Count - 1
                         sError = sError & vbCrLf & "Status : " & iError
-                        sError = sError & vbCrLf & "Submission No : " & DS.Tables(i).Rows(iType1)("SubmissionNumber")
-                        sError = sError & vbCrLf & "Status Code : " & DS.Tables(i).Rows(iType1)("StatusCode")
-                        sError = sError & vbCrLf & "Company number : " & DS.Tables(i).Rows(iType1)("CompanyNumber")
-                        sSubmission = DS.Tables(i).Rows(iType1)("SubmissionNumber")
-                        scode = DS.Tables(i).Rows(iType1)("StatusCode")
-                        sCompanyNumber = DS.Tables(i).Rows(iType1)("CompanyNumber")
+                        sError = sError & vbCrLf & "Submission No : " & DS.Tables(i).Rows(iLastRow)("SubmissionNumber")
+                        sError = sError & vbCrLf & "Status Code : " & DS.Tables(i).Rows(iLastRow)("StatusCode")
+                        sError = sError & vbCrLf & "Company number : " & DS.Tables(i).Rows(iLastRow)("CompanyNumber")
+                        sSubmission = DS.Tables(i).Rows(iLastRow)("SubmissionNumber")
+                        scode = DS.Tables(i).Rows(iLastRow)("StatusCode")
+                        sCompanyNumber = DS.Tables(i).Rows(iLastRow)("CompanyNumber")
                         iError = iError + 1
 
 

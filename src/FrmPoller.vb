@@ -26,21 +26,21 @@ Public Class FrmPoller
     Public Sub checkandrunpollerexe()
 
         Try
-            Dim path As New System.Diagnostics.ProcessStartInfo
+            Dim startInfo As New System.Diagnostics.ProcessStartInfo
             Dim p As String
 
             p = GetSetting("CH FIler", "Paths", "exepath", "C:\Program Files\Lanviria\CH FILER\")
             ' The stored folder may lack a trailing backslash. The default is used when none is
             ' saved.
             If Strings.Right(p, 1) <> "\" Then p = p & "\"
-            path.FileName = p & "Lanviria Companies House Filing Checker.exe"
+            startInfo.FileName = p & "Lanviria Companies House Filing Checker.exe"
 
-            path.WindowStyle = ProcessWindowStyle.Normal
+            startInfo.WindowStyle = ProcessWindowStyle.Normal
 
-            If System.IO.File.Exists(path.FileName) Then
-                System.Diagnostics.Process.Start(path)
+            If System.IO.File.Exists(startInfo.FileName) Then
+                System.Diagnostics.Process.Start(startInfo)
             Else
-                MsgBox("The System is unable to find the Filing Checker in the location (" & path.FileName & ")", MsgBoxStyle.Exclamation, "Unable to run Filing Checker")
+                MsgBox("The System is unable to find the Filing Checker in the location (" & startInfo.FileName & ")", MsgBoxStyle.Exclamation, "Unable to run Filing Checker")
             End If
 
         Catch ex As System.Exception
