@@ -125,7 +125,7 @@ Public Class FrmBrowse
                 sError = sError & vbCrLf & "Error Text : " & dR.Item("Text") & vbCrLf
 
                 ' Error number 1046 adds a hint about the login credentials to the text.
-                If dR("Number".Trim) = "1046" Then
+                If dR("Number") = "1046" Then
                         sError = sError & "Check Companies House login credentials and company vat registration number. "
 
                     End If
@@ -257,10 +257,7 @@ Public Class FrmBrowse
     Function SubmitHMRC(ByVal iType As Int16, Optional ByVal sExistingID As String = "", Optional ByVal bcompac As Boolean = False) As String
 
         Me.Cursor = Cursors.WaitCursor
-        Dim DtUserDetails As New DataTable
-        Dim dtBalances As New DataTable
         Dim sResponseFile As String
-        Dim sStatus As String
         Dim Transaction As New clsHMRC
         Dim dicCompany As New Dictionary(Of String, String)
         Dim dicbal As New Dictionary(Of String, Double)
@@ -431,7 +428,6 @@ Public Class FrmBrowse
     Function SubmitDetails(ByVal itype As Int16, ByVal lExistingID As String) As String
 
         Dim sResponseFile As String
-        Dim sStatus As String
         Dim sResultText As String
         Dim bSuccess As Boolean
         Dim iretcode As String
@@ -746,9 +742,7 @@ Public Class FrmBrowse
     Private Sub FrmBrowse_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         Dim strPath As String
-        Dim xfile As String
 
-        Dim i As Integer
 
         Try
             Me.CenterToScreen()
@@ -945,7 +939,6 @@ Public Class FrmBrowse
     Private Sub Populatefromcmdargs()
         Dim sCommand As String
         Dim sValue() As String
-        Dim icount As Integer
         Dim sCompanyNumber As String
         sCommand = Command()
         If Not sCommand = "" Then
@@ -1310,7 +1303,6 @@ Public Class FrmBrowse
 
     Private Sub TxtCompanyName_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtCompanyName.LostFocus
         CtrlLostFocus(TxtCompanyName)
-        Dim sText As String
 
         ' MaxLength stops typing only, so a name set from code can still be longer than 160
         ' characters.
@@ -1325,7 +1317,6 @@ Public Class FrmBrowse
     End Sub
 
     Private Sub TxtCompanyName_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtCompanyName.TextChanged
-        Dim sText As String
 
         If TxtCompanyName.Text.Length > 160 Then
 
@@ -1600,7 +1591,6 @@ Public Class FrmBrowse
         Dim xDoc As New XmlDocument
         Dim sContent As String
         Dim iIndexPos1 As Integer
-        Dim sARN As String
         Dim sCompanyName As String
         Dim sCompNo As String
         Dim sResponse As MsgBoxResult
