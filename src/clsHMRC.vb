@@ -1,5 +1,4 @@
 Imports System.Data
-Imports System.Data.SqlClient
 Imports System.IO
 Imports System.Xml
 Imports System.Text
@@ -41,10 +40,10 @@ Public Class clsHMRC
             writer.WriteEndElement()
 
             writer.WriteStartElement("TransactionID")
-            writer.WriteString(dictParam("transactionID").ToString())
+            writer.WriteString(dictParam("transactionID"))
             writer.WriteEndElement()
             writer.WriteStartElement("GatewayTest")
-            writer.WriteString(dictParam("Gatewaytest").ToString())
+            writer.WriteString(dictParam("Gatewaytest"))
             writer.WriteEndElement()
             writer.WriteEndElement()
 
@@ -53,7 +52,7 @@ Public Class clsHMRC
             writer.WriteStartElement("SenderID")
             ' SenderID and Value carry the lowercase MD5 hex of the user name and password, never
             ' the text as typed.
-            writer.WriteString(OneWayEncrypt(dictParam("CHUserName").ToString()))
+            writer.WriteString(OneWayEncrypt(dictParam("CHUserName")))
             writer.WriteEndElement()
             writer.WriteStartElement("Authentication")
             writer.WriteStartElement("Method")
@@ -61,13 +60,13 @@ Public Class clsHMRC
             writer.WriteEndElement()
 
             writer.WriteStartElement("Value")
-            writer.WriteString(OneWayEncrypt(dictParam("CHPassword").ToString()))
+            writer.WriteString(OneWayEncrypt(dictParam("CHPassword")))
             writer.WriteEndElement()
             writer.WriteEndElement()
             writer.WriteEndElement()
 
             writer.WriteStartElement("EmailAddress")
-            writer.WriteString(dictParam("Email").ToString())
+            writer.WriteString(dictParam("Email"))
             writer.WriteEndElement()
             writer.WriteEndElement()
             writer.WriteEndElement()
@@ -110,25 +109,25 @@ Public Class clsHMRC
 
             writer.WriteStartElement("FormHeader")
             writer.WriteStartElement("CompanyNumber")
-            writer.WriteString(dictParam("CompNo").ToString())
+            writer.WriteString(dictParam("CompNo"))
             writer.WriteEndElement()
             writer.WriteStartElement("CompanyType")
-            writer.WriteString(dictParam("Type").ToString())
+            writer.WriteString(dictParam("Type"))
             writer.WriteEndElement()
             writer.WriteStartElement("CompanyName")
-            writer.WriteString(dictParam("CompanyName").ToString())
+            writer.WriteString(dictParam("CompanyName"))
             writer.WriteEndElement()
             writer.WriteStartElement("CompanyAuthenticationCode")
-            writer.WriteString(dictParam("CompAuth").ToString())
+            writer.WriteString(dictParam("CompAuth"))
             writer.WriteEndElement()
             writer.WriteStartElement("PackageReference")
             ' The package reference depends on the credentials first. This exact user name and
             ' password pair selects one code whatever KeyID holds. Otherwise KeyID chooses between
             ' the other two codes and must be text that CBool accepts, or it throws.
-            If dictParam("CHUserName").ToString() = "PRESENTER_ID_PLACEHOLDER" And dictParam("CHPassword").ToString() = "PRESENTER_PASSWORD_PLACEHOLDER" Then
+            If dictParam("CHUserName") = "PRESENTER_ID_PLACEHOLDER" And dictParam("CHPassword") = "PRESENTER_PASSWORD_PLACEHOLDER" Then
                 writer.WriteString("0012")
             Else
-                If CBool(dictParam("KeyID").ToString()) = True Then
+                If CBool(dictParam("KeyID")) = True Then
                     writer.WriteString("2481")
                 Else
                     writer.WriteString("2381")
@@ -144,14 +143,14 @@ Public Class clsHMRC
             writer.WriteStartElement("SubmissionNumber")
             ' SubmissionNumber reuses the transaction ID, so the header and the form header always
             ' carry the same value.
-            writer.WriteString(dictParam("transactionID").ToString())
+            writer.WriteString(dictParam("transactionID"))
             writer.WriteEndElement()
             writer.WriteEndElement()
 
             writer.WriteStartElement("DateSigned")
             ' Datesigned is parsed with CDate under the current culture and written as yyyy-MM-dd.
             ' Text that CDate cannot parse throws.
-            writer.WriteValue(Format(CDate(dictParam("Datesigned").ToString()), "yyyy-MM-dd"))
+            writer.WriteValue(Format(CDate(dictParam("Datesigned")), "yyyy-MM-dd"))
             writer.WriteEndElement()
 
             writer.WriteStartElement("Form")
@@ -213,7 +212,7 @@ Public Class clsHMRC
         bytesToHash = md5Obj.ComputeHash(bytesToHash)
         Dim sb As New System.Text.StringBuilder()
         For Each b As Byte In bytesToHash
-            sb.Append(b.ToString("x2").ToLower())
+            sb.Append(b.ToString("x2"))
         Next
         Return sb.ToString()
     End Function
@@ -241,7 +240,7 @@ Public Class clsHMRC
             Do
                 blsize = br.Read(inLine, 0, lnFileLen)
                 writer.WriteBase64(inLine, 0, blsize)
-            Loop While Val(lnFileLen) <= Val(blsize)
+            Loop While lnFileLen <= blsize
         Catch e As Exception
             If (New EndOfStreamException).Equals(e) Then
                 Console.WriteLine("We are at end of file")
@@ -343,7 +342,6 @@ Public Class clsHMRC
             sr.Close()
             Response.Close()
             HMRCXML.LoadXml(sReply)
-            strfilename.Replace("Submit", "Response")
 
             ' Regex.Replace changes every "Submit" in the full path, folder names included.
             strfilename = System.Text.RegularExpressions.Regex.Replace(strfilename, "Submit", "Response")
@@ -400,17 +398,17 @@ Public Class clsHMRC
             writer.WriteEndElement()
 
             writer.WriteStartElement("TransactionID")
-            writer.WriteString(dictParam("transactionID").ToString())
+            writer.WriteString(dictParam("transactionID"))
             writer.WriteEndElement()
             writer.WriteStartElement("GatewayTest")
-            writer.WriteString(dictParam("Gatewaytest").ToString())
+            writer.WriteString(dictParam("Gatewaytest"))
             writer.WriteEndElement()
             writer.WriteEndElement()
 
             writer.WriteStartElement("SenderDetails")
             writer.WriteStartElement("IDAuthentication")
             writer.WriteStartElement("SenderID")
-            writer.WriteString(OneWayEncrypt(dictParam("CHUserName").ToString()))
+            writer.WriteString(OneWayEncrypt(dictParam("CHUserName")))
             writer.WriteEndElement()
             writer.WriteStartElement("Authentication")
             writer.WriteStartElement("Method")
@@ -418,13 +416,13 @@ Public Class clsHMRC
             writer.WriteEndElement()
 
             writer.WriteStartElement("Value")
-            writer.WriteString(OneWayEncrypt(dictParam("CHPassword").ToString()))
+            writer.WriteString(OneWayEncrypt(dictParam("CHPassword")))
             writer.WriteEndElement()
             writer.WriteEndElement()
             writer.WriteEndElement()
 
             writer.WriteStartElement("EmailAddress")
-            writer.WriteString(dictParam("Email").ToString())
+            writer.WriteString(dictParam("Email"))
             writer.WriteEndElement()
             writer.WriteEndElement()
             writer.WriteEndElement()
@@ -462,16 +460,16 @@ Public Class clsHMRC
             writer.WriteValue("http://xmlgw.companieshouse.gov.uk http://xmlgw.companieshouse.gov.uk/v2-1/schema/forms/GetSubmissionStatus-v2-8.xsd")
             writer.WriteEndAttribute()
             ' SubmissionNumber is omitted when ExistingID is empty, but the key must still exist.
-            If dictParam("ExistingID").ToString() <> "" Then
+            If dictParam("ExistingID") <> "" Then
                 writer.WriteStartElement("SubmissionNumber")
-                writer.WriteString(dictParam("ExistingID").ToString())
+                writer.WriteString(dictParam("ExistingID"))
                 writer.WriteEndElement()
             End If
 
 
             ' PresenterID is sent as entered, unlike SenderID, which is hashed.
             writer.WriteStartElement("PresenterID")
-            writer.WriteString(dictParam("CHUserName").ToString())
+            writer.WriteString(dictParam("CHUserName"))
             writer.WriteEndElement()
             writer.WriteEndElement()
 
@@ -517,17 +515,17 @@ Public Class clsHMRC
             writer.WriteEndElement()
 
             writer.WriteStartElement("TransactionID")
-            writer.WriteString(dictParam("transactionID").ToString())
+            writer.WriteString(dictParam("transactionID"))
             writer.WriteEndElement()
             writer.WriteStartElement("GatewayTest")
-            writer.WriteString(dictParam("Gatewaytest").ToString())
+            writer.WriteString(dictParam("Gatewaytest"))
             writer.WriteEndElement()
             writer.WriteEndElement()
 
             writer.WriteStartElement("SenderDetails")
             writer.WriteStartElement("IDAuthentication")
             writer.WriteStartElement("SenderID")
-            writer.WriteString(OneWayEncrypt(dictParam("CHUserName").ToString()))
+            writer.WriteString(OneWayEncrypt(dictParam("CHUserName")))
             writer.WriteEndElement()
             writer.WriteStartElement("Authentication")
             writer.WriteStartElement("Method")
@@ -535,13 +533,13 @@ Public Class clsHMRC
             writer.WriteEndElement()
 
             writer.WriteStartElement("Value")
-            writer.WriteString(OneWayEncrypt(dictParam("CHPassword").ToString()))
+            writer.WriteString(OneWayEncrypt(dictParam("CHPassword")))
             writer.WriteEndElement()
             writer.WriteEndElement()
             writer.WriteEndElement()
 
             writer.WriteStartElement("EmailAddress")
-            writer.WriteString(dictParam("Email").ToString())
+            writer.WriteString(dictParam("Email"))
             writer.WriteEndElement()
             writer.WriteEndElement()
             writer.WriteEndElement()
