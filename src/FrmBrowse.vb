@@ -1283,7 +1283,7 @@ Public Class FrmBrowse
     Private Sub txtCompanyNumber_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCompanyNumber.KeyPress
         ' Enter and Backspace pass through, and any other key that is not a digit is suppressed.
         ' Pasted text is not filtered here, but it is stripped on losing focus.
-        If Not Asc(e.KeyChar) = 13 And Not Asc(e.KeyChar) = 8 Then
+        If Not Asc(e.KeyChar) = Keys.Enter And Not Asc(e.KeyChar) = Keys.Back Then
 
 
             If Not IsNumeric(e.KeyChar) Then
