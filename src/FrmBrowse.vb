@@ -377,10 +377,6 @@ Public Class FrmBrowse
         Catch
         End Try
 
-        If iType = 0 Then
-            PopulateSubmissions()
-        End If
-
         Try
 
         Finally
